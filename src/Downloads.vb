@@ -203,7 +203,7 @@ Public Class Downloads
                     ProgressBar1.Value = 50
                     If zipfile.Split(".")(zipfile.Split(".").Length - 1) = "ade" Then
                         Dim Entzipdatei As String = Fil.Split("/")(Fil.Split("/").Length - 1).Split(".")(0) & ".zip"
-                        Dim GanzerPfad As String = zipfile.Split("\")(zipfile.Split("\").Length - 1)
+                        Dim GanzerPfad As String = GetFileName(zipfile)
                         Dim output As String = Replace(zipfile, GanzerPfad, Entzipdatei, , , CompareMethod.Binary)
                         If My.Computer.FileSystem.FileExists(output) Then My.Computer.FileSystem.DeleteFile(output)
                         My.Computer.FileSystem.RenameFile(zipfile, Entzipdatei)

@@ -1,0 +1,3 @@
+Public Class Errors
+
+End Class
