@@ -77,6 +77,7 @@ Module Tests
 
     Public Sub Test_Identification_refused_saves_the_list()
         Dim login As Login = ShowLogin()
+        Check(login.Text = "VellaRen - Identifizieren", "the window Login opens")
         Check(Not Asked, "no update is asked for at version 1.0")
         Check(login.Label2.Text = "Ihr Computer wurde nicht identifiziert.", "Label2: " & login.Label2.Text)
         Check(login.OK.Text = "Beenden", "OK: " & login.OK.Text)
@@ -142,5 +143,14 @@ Module Tests
         downloads.Button1.PerformClick()
         Check(IO.File.Exists(Installed), "the package is unpacked")
         Check(downloads.IsDisposed, "Downloads is closed")
+    End Sub
+
+    Public Sub Test_Downloads_says_when_Shutdown_Blocker_is_not_listed()
+        If Directory.Exists(Path.GetDirectoryName(Installed)) Then Directory.Delete(Path.GetDirectoryName(Installed), True)
+        Serve("projects.txt", "Account Manager;2.0;Verwaltet die Programme.;http://updates.example/downloads/Account-Manager.ade")
+        Dim downloads As Downloads = Global.Shutdown_Blocker.My.MyProject.Forms.Downloads
+        downloads.Show()
+        Check(Asked, "it says that the update could not be started")
+        Check(downloads.ListBox1.Items.Count = 1 AndAlso Not Directory.Exists(Path.GetDirectoryName(Installed)), "nothing is installed")
     End Sub
 End Module
