@@ -33,7 +33,7 @@ Module Tests
             For Each form In Application.OpenForms.Cast(Of Form).ToList()
                 form.Dispose()
             Next
-            Application.DoEvents()
+            Application.DoEvents() ' takes the quit that Login_FormClosed posts, or the next MsgBox would end at once
         Next
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0, 0, 1)
