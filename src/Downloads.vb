@@ -76,6 +76,7 @@ Public Class Downloads
     Dim data1 As Integer
     Dim VendorPath As String = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "Demo Works")
     Dim Dcomplete As Boolean
+    Dim Dfehler As Exception
     Dim sel As Integer
     Private Sub AddInfo(ByVal Project As String, ByVal Version As String, ByVal Description As String)
         Label1.Text = "Projekt: " & Project & vbNewLine & "Version: " & Version & vbNewLine & "Beschreibung: "
@@ -117,9 +118,8 @@ Public Class Downloads
                     MsgBox("Starten Sie dazu einfach den Account Manager und klicken Sie auf <neue Programme von Demo Works installieren>. Dort finden Sie den Download-Blocker und laden einfach die neueste Version herunter.")
                 End If
                 Try
-                    Dim path As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-                    path = Replace(path, path.Split("\")(path.Split("\").Length - 1), "").Trim
-                    path += "Startmenü\Programme\Demo Works\"
+                    Dim path As String = My.Computer.FileSystem.SpecialDirectories.Programs
+                    path += "\Demo Works\"
                     For Each Dat In My.Computer.FileSystem.GetFiles(path, FileIO.SearchOption.SearchAllSubDirectories)
                         If Dat.Contains("Account Manager.appref-ms") Then Process.Start(Dat)
                     Next
@@ -128,6 +128,7 @@ Public Class Downloads
                 End Try
             End If
 
+            If IsDisposed Then Exit Sub
             oTimer = New Timer
             oTimer.Interval = TimerIntervall
             oTimer.Start()
@@ -163,6 +164,7 @@ Public Class Downloads
         ProgressBar1.Value = 0
         Label2.Text = "Fertig..."
         Label3.Text = "Download abgeschlossen."
+        Dfehler = e.Error
         Dcomplete = True
     End Sub
     Private Sub downloader_DownloadProgressChanged(ByVal sender As Object, _
@@ -175,6 +177,7 @@ Public Class Downloads
     Private Sub afterclick()
         If My.Computer.Network.IsAvailable Then
             ListBox1.Enabled = False
+            Button1.Enabled = False
             Try
                 If My.Computer.FileSystem.DirectoryExists(My.Computer.FileSystem.CombinePath(VendorPath, GetInfo(ListBox1.SelectedIndex)(0))) Then
                     My.Computer.FileSystem.DeleteDirectory(My.Computer.FileSystem.CombinePath(VendorPath, GetInfo(ListBox1.SelectedIndex)(0)), FileIO.DeleteDirectoryOption.DeleteAllContents)
@@ -195,6 +198,7 @@ Public Class Downloads
                         Catch
                         End Try
                     End While
+                    If Dfehler IsNot Nothing Then Throw Dfehler
                 Next
                 Label2.Text = "Pakete entpacken..."
                 Dim zipfile As String
@@ -235,6 +239,7 @@ Public Class Downloads
                 Try
                     ControlBox = True
                     ListBox1.Enabled = True
+                    Button1.Enabled = True
                     Label2.Text = ""
                     Label3.Text = ""
                     ProgressBar1.Value = 0
@@ -275,9 +280,12 @@ Public Class Downloads
         sf.FormatFlags = StringFormatFlags.NoWrap
         Dim rc As New Rectangle(5, 5, e.ClipRectangle.Right - 10, e.ClipRectangle.Bottom - 10)
 
+        Dim font As New Font("Comic Sans MS", 12, FontStyle.Regular)
         e.Graphics.DrawString(sNormedText, _
-                                    New Font("Comic Sans MS", 12, FontStyle.Regular), _
+                                    font, _
                                     Brushes.Black, rc, sf)
+        font.Dispose()
+        sf.Dispose()
 
     End Sub
 

@@ -224,7 +224,10 @@ Public Class Login
 
 
         If My.Computer.Network.IsAvailable Then
-            UpdateIt()
+            Try
+                UpdateIt()
+            Catch
+            End Try
             Refresh()
             System.Windows.Forms.Application.DoEvents()
             Dim Web As New System.Net.WebClient
@@ -283,7 +286,7 @@ Public Class Login
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
 
-        LinkLabel1.Text &= " - Wählen Sie, welche Option zutrifft."
+        LinkLabel1.Text = "Wieso? - Wählen Sie, welche Option zutrifft."
 
         Label1.Text = Passend(ComboBox1.SelectedIndex)
 

@@ -95,6 +95,7 @@ Module Tests
         login.Dispose()
         Global.Shutdown_Blocker.My.MySettings.Default.IdentificationData = ""
         Serve("uploads/id-liste.txt", Nothing)
+        Serve("uploads/vicftasam.txt", Nothing)
         login = ShowLogin()
         Check(login.Label2.Text.StartsWith("Es konnte keine Verbindung zum Server aufgebaut"), "no list: " & login.Label2.Text)
         Check(login.OK.Text = "Beenden", "OK: " & login.OK.Text)
@@ -138,7 +139,7 @@ Module Tests
         IO.File.Move(package, package & ".weg")
         Dim downloads As Downloads = Global.Shutdown_Blocker.My.MyProject.Forms.Downloads
         downloads.Show()
-        Check(Global.Shutdown_Blocker.My.MyProject.Forms.Errors.Visible AndAlso Global.Shutdown_Blocker.My.MyProject.Forms.Errors.TextBox1.Text <> "", "Errors shows the failure")
+        Check(Global.Shutdown_Blocker.My.MyProject.Forms.Errors.Visible AndAlso Global.Shutdown_Blocker.My.MyProject.Forms.Errors.TextBox1.Text.Contains("404"), "Errors shows the failed download: " & Global.Shutdown_Blocker.My.MyProject.Forms.Errors.TextBox1.Text)
         IO.File.Move(package & ".weg", package)
         downloads.Button1.PerformClick()
         Check(IO.File.Exists(Installed), "the package is unpacked")
