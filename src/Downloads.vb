@@ -73,7 +73,7 @@ Public Class Downloads
     WithEvents oTimer As Timer
     Dim Projects() As String
     Dim actuellAdress() As String
-    Dim data1 As Integer
+    Dim Dateinummer As Integer
     Dim VendorPath As String = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "Demo Works")
     Dim Dcomplete As Boolean
     Dim Dfehler As Exception
@@ -143,9 +143,9 @@ Public Class Downloads
     End Function
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         ListBox1.SelectedIndex = sel
-        Dim asuefj() As String = GetInfo(ListBox1.SelectedIndex)
-        AddInfo(asuefj(0), asuefj(1), asuefj(2))
-        actuellAdress = Split(asuefj(3), "!!!")
+        Dim SD() As String = GetInfo(ListBox1.SelectedIndex)
+        AddInfo(SD(0), SD(1), SD(2))
+        actuellAdress = Split(SD(3), "!!!")
     End Sub
     Private Sub handleError(ByVal exc As Exception)
         Errors.TextBox1.Text = exc.Message
@@ -172,7 +172,7 @@ Public Class Downloads
     Handles downloader.DownloadProgressChanged
         ProgressBar1.Value = e.ProgressPercentage
         Label2.Text = Math.Round(e.BytesReceived / 1000, 2) & " von " & Math.Round(e.TotalBytesToReceive / 1000, 2) & " KB"
-        Label3.Text = e.ProgressPercentage & "% - Datei " & data1 & " von " & actuellAdress.Length
+        Label3.Text = e.ProgressPercentage & "% - Datei " & Dateinummer & " von " & actuellAdress.Length
     End Sub
     Private Sub afterclick()
         If My.Computer.Network.IsAvailable Then
@@ -189,7 +189,7 @@ Public Class Downloads
                     Dcomplete = False
                     Label3.Text = "Ermittle Daten..."
                     Label2.Text = "Download wird vorbereitet."
-                    data1 = index + 1
+                    Dateinummer = index + 1
                     file = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.CombinePath(VendorPath, GetInfo(ListBox1.SelectedIndex)(0)), actuellAdress(index).Split("/")(actuellAdress(index).Split("/").Length - 1))
                     Download(actuellAdress(index), file)
                     While Dcomplete = False
@@ -207,8 +207,8 @@ Public Class Downloads
                     ProgressBar1.Value = 50
                     If zipfile.Split(".")(zipfile.Split(".").Length - 1) = "ade" Then
                         Dim Entzipdatei As String = Fil.Split("/")(Fil.Split("/").Length - 1).Split(".")(0) & ".zip"
-                        Dim GanzerPfad As String = GetFileName(zipfile)
-                        Dim output As String = Replace(zipfile, GanzerPfad, Entzipdatei, , , CompareMethod.Binary)
+                        Dim Dateiname As String = GetFileName(zipfile)
+                        Dim output As String = Replace(zipfile, Dateiname, Entzipdatei, , , CompareMethod.Binary)
                         If My.Computer.FileSystem.FileExists(output) Then My.Computer.FileSystem.DeleteFile(output)
                         My.Computer.FileSystem.RenameFile(zipfile, Entzipdatei)
                         Dim uz As New ClassUnzip(output, output.Remove(output.Length - Entzipdatei.Length))
